@@ -1,0 +1,54 @@
+Imports BPFrame
+
+<Collection("UI")>
+Public Class BgmTests
+
+    Private Function Tags(ByVal strTitle As String, ByVal strTrack As String) As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {
+            {"TIT2", strTitle}, {"TPE1", "Artist A"}, {"TALB", "Album B"}, {"TRCK", strTrack}, {"TYER", "2009"}}
+    End Function
+
+    Private Function Row(ByVal lvi As ListViewItem) As String()
+        Return lvi.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mp3ImportShowsTagsAndLength()
+        ResetApp()
+        Dim strFolder As String = NewFolder()
+        WriteMp3(Path.Combine(strFolder, "song.mp3"), 10, Tags("Song One", "7"))
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            frm.TabControl1.SelectedTab = frm.TabPageBGM
+            frm.txbBGMFolder.Text = strFolder
+            frm.ckbxMp3.Checked = True
+            frm.btnBGMFromFile.PerformClick()
+            Assert.Equal(New String() {"song.mp3", "Song One", "00:00:10", "Artist A", "Album B", "7", "2009", strFolder},
+                         Row(frm.lvBGMList.Items(0)))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PlaylistSavedToAPlyFileOpensAgain()
+        ResetApp()
+        Dim strFolder As String = NewFolder()
+        For Each strName As String In New String() {"a.mp3", "b.mp3"}
+            WriteMp3(Path.Combine(strFolder, strName), 1, Tags(strName, "1"))
+        Next
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            frm.RegistPlayItem(Path.Combine(strFolder, "b.mp3"))
+            frm.RegistPlayItem(Path.Combine(strFolder, "a.mp3"))
+            Dim strPly As String = Path.Combine(strFolder, "list.ply")
+            CallPrivate(frm, "SaveBGM", strPly)
+            frm.lvBGMList.Items.Clear()
+            CallPrivate(frm, "InitBGM", strPly)
+            Assert.Equal(New String() {"b.mp3", "a.mp3"}, frm.lvBGMList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+End Class
