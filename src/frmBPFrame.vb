@@ -72,6 +72,7 @@ Public Class frmBPFrame
         My.Settings.Window_Top = Me.Top
         My.Settings.Window_Height = Me.Height
         My.Settings.Window_Width = Me.Width
+        My.Settings.Shopping_Index = m_nShopDisplayIndex
 
         My.Settings.Save()
 
@@ -716,15 +717,14 @@ Public Class frmBPFrame
             My.Settings.General_MostFront = frm.ckbxMostFront.Checked
             My.Settings.Save()
             ' 再初期化
-            OptionInit()
-            Init()
-
             If frm.PictureDataChanged Then
                 m_nPicDisplayIndex = 0
             End If
             If frm.GoodsDataChanged Then
                 m_nShopDisplayIndex = 0
             End If
+            OptionInit()
+            Init()
 
             frm.Dispose()
 

@@ -54,6 +54,27 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
+    Public Sub OptionsWithAFolderOfFewerImagesShowsItsFirstImage()
+        ResetApp()
+        Settings.Image_ImagePath = ImageFolder(3)
+        Settings.Image_Png = True
+        Dim strFolder As String = ImageFolder(1)
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            frm.btnPrevious.PerformClick()
+            OnNextWindow(Sub(f)
+                             CType(f, frmOption).txbImageFolder.Text = strFolder
+                             CType(f, frmOption).btnOK.PerformClick()
+                         End Sub)
+            frm.btnOption.PerformClick()
+            Assert.Equal(0, GetField(frm, "m_nPicDisplayIndex"))
+            Assert.Equal(Color.FromArgb(60, 0, 0), CType(frm.pbxViewer.Image, Bitmap).GetPixel(0, 0))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OptionsRefuseAnIntervalThatIsNotAWholeNumberOfOneOrMore()
         ResetApp()
         Dim frm As frmBPFrame = ShowMain()
