@@ -20,6 +20,30 @@ Friend Module Helpers
         Settings.Reset()
     End Sub
 
+    ' The vendor server stand-in's goods file for this test run; SetStock changes a goods's stock there.
+    Public Sub SetStock(ByVal strGoodsID As String, ByVal strStockStatus As String)
+        Dim strFile As String = Environment.GetEnvironmentVariable("GOODS_FILE")
+        Dim goods As New XmlDocument()
+        goods.Load(strFile)
+        CType(goods.SelectSingleNode("//Goods[@GoodsID='" + strGoodsID + "']"), XmlElement).SetAttribute("StockStatus", strStockStatus)
+        goods.Save(strFile)
+    End Sub
+
+    ' Writes the goods list the catalog shows (Data.xml), as the options dialog saves it.
+    Public Sub WriteGoodsData(ByVal ParamArray goods()() As String)
+        Dim xmlDoc As New XmlDocument()
+        Dim root As XmlElement = xmlDoc.AppendChild(xmlDoc.CreateElement("DOC"))
+        For Each item() As String In goods
+            Dim elm As XmlElement = root.AppendChild(xmlDoc.CreateElement("Goods"))
+            elm.SetAttribute("GoodsID", item(0))
+            elm.SetAttribute("ImageCode", item(1))
+            elm.SetAttribute("GoodsName", item(2))
+            elm.SetAttribute("MiniPrice", item(3))
+            elm.SetAttribute("StockStatus", "0")
+        Next
+        xmlDoc.Save(BPFrame.SystemConst.GetAppPath() + "/Data.xml")
+    End Sub
+
     Public Function NewFolder() As String
         Dim strPath As String = Path.Combine(Path.GetTempPath(), "bpframe-" + Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strPath)
