@@ -15,6 +15,7 @@ RUN_ENV := MONO_IOMAP=all LD_LIBRARY_PATH=$(OUT) http_proxy=http://127.0.0.1:$(P
 build:
 	dotnet build tests/BPFrame.Tests.vbproj -o $(OUT) -nologo -v q
 	dotnet build stubs/server/VendorServer.vbproj -o $(OUT) -nologo -v q
+	gcc -O2 -shared -fPIC -o $(OUT)/libwinmm.so stubs/winmm/winmm.c
 
 test: build
 	rm -rf $(OUT)/home && mkdir -p $(OUT)/home && cp stubs/server/goods.xml $(OUT)/home/

@@ -25,9 +25,9 @@ Public Class MCI
     End Function
 
     Private Function SendMusicTime() As Double
-        Dim Temp As New String(Chr(0), 255)
-        mciSendString("status " + m_aliasName + " length", Temp, Len(Temp), IntPtr.Zero)
-        Return Val(Temp)
+        Dim Temp As New System.Text.StringBuilder(255)
+        mciSendString("status " + m_aliasName + " length", Temp, Temp.Capacity, IntPtr.Zero)
+        Return Val(Temp.ToString())
     End Function
 
     Private Sub CloseMusic()
@@ -38,7 +38,7 @@ Public Class MCI
     End Sub
 
     <DllImport("winmm.dll", CharSet:=CharSet.Auto)> _
-    Private Shared Function mciSendString(ByVal command As String, ByVal buffer As String, ByVal bufferSize As Integer, ByVal hwndCallback As IntPtr) As Integer
+    Private Shared Function mciSendString(ByVal command As String, ByVal buffer As System.Text.StringBuilder, ByVal bufferSize As Integer, ByVal hwndCallback As IntPtr) As Integer
     End Function
 
 End Class 'Class MCI

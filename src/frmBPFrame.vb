@@ -29,7 +29,7 @@ Public Class frmBPFrame
 
     ' BGM再生ファンクション
     Private Declare Auto Function mciSendString Lib "winmm.dll" Alias "mciSendString" _
-    (ByVal command As String, ByVal buffer As String, _
+    (ByVal command As String, ByVal buffer As System.Text.StringBuilder, _
     ByVal bufferSize As Integer, ByVal hwndCallback As IntPtr) As Integer
 
 #Region "オプション関連定義"
@@ -1470,15 +1470,14 @@ Public Class frmBPFrame
     '-----------------------------------------------------------
     Private Function GetMusicTime() As Double
 
-        Dim sLen As String
+        Dim sLen As New System.Text.StringBuilder(255)
         Dim NowsMusicTime As Double
 
-        sLen = New String(vbNullChar, 255)
         ' 曲の長さを取得
-        mciSendString("status " & m_aliasName & " length", sLen, Len(sLen), IntPtr.Zero)
+        mciSendString("status " & m_aliasName & " length", sLen, sLen.Capacity, IntPtr.Zero)
 
         ' 文字列を数値に変換(ミリ秒)
-        NowsMusicTime = Val(sLen)
+        NowsMusicTime = Val(sLen.ToString())
 
         Return NowsMusicTime
 

@@ -51,4 +51,84 @@ Public Class BgmTests
         End Try
     End Sub
 
+    ' Plays a list of a 2-second and a 3-second wav file.
+    Private Function PlayerWithTwoWavs() As frmBPFrame
+        Dim strFolder As String = NewFolder()
+        WriteWav(Path.Combine(strFolder, "one.wav"), 2)
+        WriteWav(Path.Combine(strFolder, "two.wav"), 3)
+        Dim frm As frmBPFrame = ShowMain()
+        frm.TabControl1.SelectedTab = frm.TabPageBGM
+        frm.RegistPlayItem(Path.Combine(strFolder, "one.wav"))
+        frm.RegistPlayItem(Path.Combine(strFolder, "two.wav"))
+        Return frm
+    End Function
+
+    Private Sub Tick(ByVal frm As frmBPFrame, ByVal nTimes As Integer)
+        For i As Integer = 1 To nTimes
+            CallPrivate(frm, "Timer3_Tick", frm.Timer3, EventArgs.Empty)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub WavImportShowsTheLengthFromItsHeader()
+        ResetApp()
+        Dim strFolder As String = NewFolder()
+        WriteWav(Path.Combine(strFolder, "three.wav"), 3)
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            frm.TabControl1.SelectedTab = frm.TabPageBGM
+            frm.txbBGMFolder.Text = strFolder
+            frm.ckbxWav.Checked = True
+            frm.btnBGMFromFile.PerformClick()
+            Assert.Equal("00:00:03", frm.lvBGMList.Items(0).SubItems(2).Text)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PlayPauseStopAndStepThroughTheList()
+        ResetApp()
+        Dim frm As frmBPFrame = PlayerWithTwoWavs()
+        Try
+            frm.btnMusicPlay.PerformClick()
+            Assert.Equal("one.wav", frm.lblBGMPlayTitle.Text)
+            Tick(frm, 1)
+            Assert.Equal("00:00:01 / 00:00:02", frm.lblPlayProgressTime.Text)
+
+            frm.btnBGMPrev.PerformClick()
+            Assert.Equal("two.wav", frm.lblBGMPlayTitle.Text)
+            frm.btnBGMNext.PerformClick()
+            Assert.Equal("one.wav", frm.lblBGMPlayTitle.Text)
+
+            frm.btnBGMPause.PerformClick()
+            Assert.False(frm.Timer3.Enabled)
+            Assert.True(GetField(frm, "m_bBGMPausing"))
+            frm.btnBGMPause.PerformClick()
+            Assert.True(frm.Timer3.Enabled)
+
+            frm.btnMusicStop.PerformClick()
+            Assert.False(frm.Timer3.Enabled)
+            Assert.False(GetField(frm, "m_bBGMPlaying"))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NextTrackStartsWhenTheElapsedTimePassesTheLength()
+        ResetApp()
+        Dim frm As frmBPFrame = PlayerWithTwoWavs()
+        Try
+            frm.btnMusicPlay.PerformClick()
+            Tick(frm, 2)
+            Assert.Equal("one.wav", frm.lblBGMPlayTitle.Text)
+            Tick(frm, 1)
+            Assert.Equal("two.wav", frm.lblBGMPlayTitle.Text)
+            Assert.Equal(Color.SkyBlue, frm.lvBGMList.Items(1).BackColor)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
 End Class

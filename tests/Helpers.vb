@@ -127,6 +127,16 @@ Friend Module Helpers
         End Using
     End Sub
 
+    ' A silent 8 kHz, 8-bit mono WAV file of the given seconds.
+    Public Sub WriteWav(ByVal strPath As String, ByVal nSeconds As Integer)
+        Dim nData As Integer = 8000 * nSeconds
+        Using w As New BinaryWriter(File.Create(strPath))
+            w.Write(Encoding.ASCII.GetBytes("RIFF")) : w.Write(36 + nData) : w.Write(Encoding.ASCII.GetBytes("WAVEfmt "))
+            w.Write(16) : w.Write(CShort(1)) : w.Write(CShort(1)) : w.Write(8000) : w.Write(8000) : w.Write(CShort(1)) : w.Write(CShort(8))
+            w.Write(Encoding.ASCII.GetBytes("data")) : w.Write(nData) : w.Write(Enumerable.Repeat(CByte(128), nData).ToArray())
+        End Using
+    End Sub
+
     Private Function BigEndian(ByVal n As Integer) As Byte()
         Return New Byte() {CByte(n >> 24), CByte((n >> 16) And 255), CByte((n >> 8) And 255), CByte(n And 255)}
     End Function
