@@ -33,7 +33,9 @@ Module VendorServer
 
     Private Sub Serve(ByVal stream As NetworkStream, ByVal strGoodsFile As String)
         Dim reader As New StreamReader(stream, Encoding.ASCII)
-        Dim strTarget As String = reader.ReadLine().Split(" "c)(1)
+        Dim strRequest As String = reader.ReadLine()
+        If strRequest Is Nothing Then Return
+        Dim strTarget As String = strRequest.Split(" "c)(1)
         Dim strLine As String = reader.ReadLine()
         Do Until String.IsNullOrEmpty(strLine)
             strLine = reader.ReadLine()
