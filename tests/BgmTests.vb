@@ -51,6 +51,33 @@ Public Class BgmTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TrackColumnSortsAsNumbersAndSelectedRowsCopyAsText()
+        ResetApp()
+        Dim strFolder As String = NewFolder()
+        WriteMp3(Path.Combine(strFolder, "a.mp3"), 1, Tags("Ten", "10"))
+        WriteMp3(Path.Combine(strFolder, "b.mp3"), 1, Tags("Two", "2"))
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            frm.TabControl1.SelectedTab = frm.TabPageBGM
+            frm.RegistPlayItem(Path.Combine(strFolder, "a.mp3"))
+            frm.RegistPlayItem(Path.Combine(strFolder, "b.mp3"))
+            CallPrivate(frm, "lvBGMList_ColumnClick", frm.lvBGMList, New ColumnClickEventArgs(5))
+            Assert.Equal("b.mp3", frm.lvBGMList.Items(0).Text)
+
+            CallPrivate(frm, "lvBGMList_KeyDown", frm.lvBGMList, New KeyEventArgs(Keys.Control Or Keys.A))
+            frm.tsmiBGMCopy.PerformClick()
+            Dim lines() As String = Clipboard.GetText().Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.Equal(3, lines.Length)
+            Assert.Equal(strFolder + "\b.mp3" + vbTab + "Two" + vbTab + "00:00:01" + vbTab + "Artist A" + vbTab + "Album B" + vbTab + "2" + vbTab + "2009", lines(1))
+
+            frm.tsmiBGMdelete.PerformClick()
+            Assert.Equal(0, frm.lvBGMList.Items.Count)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
     ' Plays a list of a 2-second and a 3-second wav file.
     Private Function PlayerWithTwoWavs() As frmBPFrame
         Dim strFolder As String = NewFolder()
@@ -110,6 +137,22 @@ Public Class BgmTests
             frm.btnMusicStop.PerformClick()
             Assert.False(frm.Timer3.Enabled)
             Assert.False(GetField(frm, "m_bBGMPlaying"))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AFileThatCannotBeOpenedIsSkippedOnTheNextTick()
+        ResetApp()
+        Dim frm As frmBPFrame = PlayerWithTwoWavs()
+        Try
+            File.Delete(Path.Combine(frm.lvBGMList.Items(0).SubItems(7).Text, "one.wav"))
+            frm.btnMusicPlay.PerformClick()
+            Assert.False(GetField(frm, "m_bBGMPlaying"))
+            Tick(frm, 1)
+            Assert.Equal("two.wav", frm.lblBGMPlayTitle.Text)
+            Assert.True(GetField(frm, "m_bBGMPlaying"))
         Finally
             frm.Close()
         End Try

@@ -39,6 +39,22 @@ Public Class BookmarkTests
     End Sub
 
     <Fact>
+    Public Sub SelectedRowsAreDeleted()
+        ResetApp()
+        WriteBookmarks("1101", "1211")
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            frm.DataGridView1.ClearSelection()
+            frm.DataGridView1.Rows(0).Selected = True
+            frm.tsmiDelete.PerformClick()
+            Assert.Equal(1, frm.DataGridView1.Rows.Count)
+            Assert.Equal("1211", Cell(frm, "GoodsID", 0))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CopiedLinkAddsItsGoods()
         ResetApp()
         Dim frm As frmBPFrame = ShowMain()

@@ -16,6 +16,12 @@ Public Class StartupTests
         xmlDoc.SelectSingleNode("/DOC/PASSWORD/@Value").Value = "wrong"
         xmlDoc.Save(strINIPath)
         Assert.Equal(SystemConst.GRADE_STANDARD, SystemConst.SystemGrade())
+
+        ' A file without the tag is repaired.
+        File.WriteAllText(strINIPath, "<DOC/>")
+        Assert.Equal(SystemConst.GRADE_STANDARD, SystemConst.SystemGrade())
+        xmlDoc.Load(strINIPath)
+        Assert.Equal("", xmlDoc.SelectSingleNode("/DOC/PASSWORD/@Value").Value)
     End Sub
 
     <Fact>

@@ -31,6 +31,34 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
+    Public Sub SlideshowStartsAtTheIntervalWithTheBgmAndCopiesThePathWhenStopped()
+        ResetApp()
+        Settings.Image_ImagePath = ImageFolder(2)
+        Settings.Image_Png = True
+        Settings.Timer1 = 4
+        Settings.BGM_WithViewer = True
+        Dim strWav As String = Path.Combine(NewFolder(), "bgm.wav")
+        WriteWav(strWav, 1)
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            frm.RegistPlayItem(strWav)
+            frm.btnStop.PerformClick()
+            Assert.True(frm.Timer1.Enabled)
+            Assert.Equal(4000, frm.Timer1.Interval)
+            Assert.True(GetField(frm, "m_bBGMPlaying"))
+            CallPrivate(frm, "Timer1_Tick", frm.Timer1, EventArgs.Empty)
+            Assert.Equal(1, GetField(frm, "m_nPicDisplayIndex"))
+
+            frm.btnStop.PerformClick()
+            Assert.False(frm.Timer1.Enabled)
+            frm.tsmiVWCopyPath.PerformClick()
+            Assert.Equal(Path.Combine(Settings.Image_ImagePath, "img2.png"), Clipboard.GetText())
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OptionsOkSavesTheSettings()
         ResetApp()
         Dim strFolder As String = ImageFolder(1)
