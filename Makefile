@@ -2,7 +2,7 @@
 # Both run under Mono with what the program needs from stubs/ (see README.md).
 SHELL := /bin/bash
 OUT := $(CURDIR)/out
-XUNIT := $(HOME)/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+XUNIT = $(shell dotnet nuget locals global-packages -l | sed 's/^global-packages: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 # The vendor server stand-in, reached through http_proxy; the browser stand-in, on PATH.
 PORT := 8642
 SERVER := mono VendorServer.exe $(PORT)
