@@ -25,13 +25,20 @@ Public Class BgmTests
             frm.btnBGMFromFile.PerformClick()
             Assert.Equal(New String() {"song.mp3", "Song One", "00:00:10", "Artist A", "Album B", "7", "2009", strFolder},
                          Row(frm.lvBGMList.Items(0)))
+
+            ' A file dropped on the list is added too.
+            Dim strDropped As String = Path.Combine(NewFolder(), "dropped.mp3")
+            WriteMp3(strDropped, 1, New Dictionary(Of String, String))
+            Dim data As New DataObject(DataFormats.FileDrop, New String() {strDropped})
+            CallPrivate(frm, "lvBGMList_DragDrop", frm.lvBGMList, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link))
+            Assert.Equal(New String() {"dropped.mp3", "", "00:00:01"}, Row(frm.lvBGMList.Items(1)).Take(3).ToArray())
         Finally
             frm.Close()
         End Try
     End Sub
 
     <Fact>
-    Public Sub PlaylistSavedToAPlyFileOpensAgain()
+    Public Sub PlaylistSavedToAPlyFileOrAtCloseOpensAgain()
         ResetApp()
         Dim strFolder As String = NewFolder()
         For Each strName As String In New String() {"a.mp3", "b.mp3"}
@@ -45,6 +52,14 @@ Public Class BgmTests
             CallPrivate(frm, "SaveBGM", strPly)
             frm.lvBGMList.Items.Clear()
             CallPrivate(frm, "InitBGM", strPly)
+            Assert.Equal(New String() {"b.mp3", "a.mp3"}, frm.lvBGMList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
+        Finally
+            frm.Close()
+        End Try
+
+        ' The list saved at close comes back at the next start.
+        frm = ShowMain()
+        Try
             Assert.Equal(New String() {"b.mp3", "a.mp3"}, frm.lvBGMList.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
         Finally
             frm.Close()
