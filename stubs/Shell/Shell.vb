@@ -32,10 +32,17 @@ Public Class ShellFolder
         Return New ShellFolderItem(bName)
     End Function
 
-    ' Columns: 13 artist, 14 album, 15 year, 21 title, 26 track, 27 length (hh:mm:ss).
+    ' Columns: 13 artist, 14 album, 15 year, 21 title, 26 track, 27 length (hh:mm:ss). Like the
+    ' shell, it answers "" for a file it cannot read.
     Public Function GetDetailsOf(ByVal vItem As Object, ByVal iColumn As Integer) As String Implements Shell32.Folder.GetDetailsOf
         Dim item As Shell32.FolderItem = CType(vItem, Shell32.FolderItem)
-        Using media As TagLib.File = TagLib.File.Create(Path.Combine(m_strPath, item.Name))
+        Dim media As TagLib.File
+        Try
+            media = TagLib.File.Create(Path.Combine(m_strPath, item.Name))
+        Catch ex As Exception
+            Return ""
+        End Try
+        Using media
             Select Case iColumn
                 Case 13
                     Return If(media.Tag.JoinedPerformers, "")
