@@ -90,11 +90,9 @@ Public Class frmOption
         End If
 
         Dim idx As Integer
-        For Each xmlElm As XmlElement In xmlElmParent.GetElementsByTagName("Category")
-            If xmlElm.ParentNode Is xmlElmParent Then
-                idx = cbx.Items.Add(New ComboBoxItem(xmlElm.GetAttribute("Name"), xmlElm.GetAttribute("ID"), xmlElm))
-                If strSelectID.Length > 0 AndAlso strSelectID = xmlElm.GetAttribute("ID") Then cbx.SelectedIndex = idx
-            End If
+        For Each xmlElm As XmlElement In xmlElmParent.SelectNodes("Category")
+            idx = cbx.Items.Add(New ComboBoxItem(xmlElm.GetAttribute("Name"), xmlElm.GetAttribute("ID"), xmlElm))
+            If strSelectID.Length > 0 AndAlso strSelectID = xmlElm.GetAttribute("ID") Then cbx.SelectedIndex = idx
         Next
 
     End Sub
