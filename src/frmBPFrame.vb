@@ -824,6 +824,7 @@ Public Class frmBPFrame
                 DataGridView1.CommitEdit(DataGridViewDataErrorContexts.Commit)
             End If
             DataGridView1("check", e.RowIndex).Value = Not DataGridView1("check", e.RowIndex).Value
+            CType(DataGridView1("check", e.RowIndex), DataGridViewCheckBoxCell).EditingCellFormattedValue = False
             DataGridView1.EndEdit()
         End If
 

@@ -74,9 +74,19 @@ Public Class BookmarkTests
         Dim frm As frmBPFrame = ShowMain()
         Dim captions As New List(Of String)
         Try
+            frm.TabControl1.SelectedTab = frm.TabPageCheckGoods
+            frm.DataGridView1("check", 3).Value = False
+            ' A click on the 4th row's box, through the grid's own mouse handling.
+            Dim rect As Rectangle = frm.DataGridView1.GetCellDisplayRectangle(0, 3, False)
+            Dim click As New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)
             CloseNextMessage(captions)
-            CallPrivate(frm, "DataGridView1_CellContentClick", frm.DataGridView1, New DataGridViewCellEventArgs(0, 3))
+            CallPrivate(frm.DataGridView1, "OnMouseDown", click)
+            CallPrivate(frm.DataGridView1, "OnMouseUp", click)
+            CallPrivate(frm.DataGridView1, "OnMouseClick", click)
             Assert.Equal(New String() {"警告"}, captions)
+            Assert.Equal(False, frm.DataGridView1("check", 3).EditedFormattedValue)
+            ' A click elsewhere afterwards.
+            frm.DataGridView1.CurrentCell = frm.DataGridView1("GoodsName", 0)
             Assert.Equal(False, Cell(frm, "check", 3))
             Assert.Equal(True, Cell(frm, "check", 2))
         Finally
