@@ -77,6 +77,7 @@ Public Class frmBPFrame
         My.Settings.Save()
 
         ' チェック商品情報保存
+        DataGridView1.EndEdit()
         SaveCheckedGoods()
         ' BGMプレイリスト保存
         SaveBGM()

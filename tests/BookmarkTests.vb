@@ -23,6 +23,29 @@ Public Class BookmarkTests
         Return frm.DataGridView1(strColumn, nRow).Value
     End Function
 
+    ' A click on a row's box, through the grid's own mouse handling.
+    Private Sub ClickCheck(ByVal frm As frmBPFrame, ByVal nRow As Integer)
+        frm.TabControl1.SelectedTab = frm.TabPageCheckGoods
+        Dim rect As Rectangle = frm.DataGridView1.GetCellDisplayRectangle(0, nRow, False)
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)
+        CallPrivate(frm.DataGridView1, "OnMouseDown", click)
+        CallPrivate(frm.DataGridView1, "OnMouseUp", click)
+        CallPrivate(frm.DataGridView1, "OnMouseClick", click)
+    End Sub
+
+    <Fact>
+    Public Sub ACheckClickedLastIsSavedAtClose()
+        ResetApp()
+        WriteBookmarks("1101")
+        Dim frm As frmBPFrame = ShowMain()
+        frm.DataGridView1("check", 0).Value = False
+        ClickCheck(frm, 0)
+        frm.Close()
+        Dim xmlDoc As New XmlDocument()
+        xmlDoc.Load(SystemConst.GetAppPath() + "/CheckData.xml")
+        Assert.Equal("True", xmlDoc.SelectSingleNode("/DOC/CheckedGoods/@Check").Value)
+    End Sub
+
     <Fact>
     Public Sub BookmarksAreRestoredAtStartWithThumbnails()
         ResetApp()
@@ -74,15 +97,9 @@ Public Class BookmarkTests
         Dim frm As frmBPFrame = ShowMain()
         Dim captions As New List(Of String)
         Try
-            frm.TabControl1.SelectedTab = frm.TabPageCheckGoods
             frm.DataGridView1("check", 3).Value = False
-            ' A click on the 4th row's box, through the grid's own mouse handling.
-            Dim rect As Rectangle = frm.DataGridView1.GetCellDisplayRectangle(0, 3, False)
-            Dim click As New MouseEventArgs(MouseButtons.Left, 1, rect.X + rect.Width \ 2, rect.Y + rect.Height \ 2, 0)
             CloseNextMessage(captions)
-            CallPrivate(frm.DataGridView1, "OnMouseDown", click)
-            CallPrivate(frm.DataGridView1, "OnMouseUp", click)
-            CallPrivate(frm.DataGridView1, "OnMouseClick", click)
+            ClickCheck(frm, 3)
             Assert.Equal(New String() {"警告"}, captions)
             Assert.Equal(False, frm.DataGridView1("check", 3).EditedFormattedValue)
             ' A click elsewhere afterwards.
