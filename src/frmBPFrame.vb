@@ -279,12 +279,19 @@ Public Class frmBPFrame
         Dim strGoodsDataFile As String = strAppPath + SystemConst.GOODS_DATA_FILE
         If File.Exists(strGoodsDataFile) Then
             Try
+                m_xmlDoc = New System.Xml.XmlDocument
                 m_xmlDoc.Load(strGoodsDataFile)
+                ' 商品数より先の商品は先頭から表示
+                If m_nShopDisplayIndex > m_xmlDoc.DocumentElement.ChildNodes.Count - 1 Then
+                    m_nShopDisplayIndex = 0
+                End If
                 m_htmlText = MakeHtml(m_nShopDisplayIndex)
                 WebBrowser1.Navigate("about:blank")
             Catch ex As Exception
                 m_xmlDoc = Nothing
             End Try
+        Else
+            m_xmlDoc = Nothing
         End If
 
         ' チェックした商品記録XMLファイルの読み込み
@@ -549,6 +556,10 @@ Public Class frmBPFrame
     '-----------------------------------------------------------
     Private Sub btnCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCheck.Click
 
+        ' 商品データがない場合
+        If m_xmlDoc Is Nothing Then
+            Return
+        End If
 
         ' 再生中ならとめる
         If btnStop.Text = "Stop" Then

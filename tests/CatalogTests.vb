@@ -96,4 +96,52 @@ Public Class CatalogTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub WithoutGoodsDataTheCatalogButtonsDoNothing()
+        ResetApp()
+        Dim frm As frmBPFrame = ShowCatalog()
+        Try
+            frm.btnNext.PerformClick()
+            frm.btnPrevious.PerformClick()
+            frm.btnStop.PerformClick()
+            frm.btnStop.PerformClick()
+            frm.btnCheck.PerformClick()
+            Assert.Equal(0, frm.DataGridView1.Rows.Count)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GoodsThatCannotBeShownAtStartLeaveTheCatalogWorking()
+        ResetApp()
+        ' A saved index past the end of the goods list.
+        Settings.Shopping_Coninue = True
+        Settings.Shopping_Index = 5
+        WriteGoodsData({"1001", "F1001", "First", "1050"}, {"1101", "F1101", "Second", "2100"})
+        Dim frm As frmBPFrame = ShowCatalog()
+        Try
+            Assert.Contains("First", CStr(GetField(frm, "m_htmlText")))
+            frm.btnNext.PerformClick()
+            Assert.Contains("Second", CStr(GetField(frm, "m_htmlText")))
+        Finally
+            frm.Close()
+        End Try
+
+        ' An empty goods list, then the goods of a category chosen in the options.
+        WriteGoodsData()
+        frm = ShowCatalog()
+        Try
+            OnNextWindow(Sub(f)
+                             Dim opt As frmOption = CType(f, frmOption)
+                             opt.cbxMainCategory.SelectedIndex = 1
+                             opt.btnOK.PerformClick()
+                         End Sub)
+            frm.btnOption.PerformClick()
+            Assert.Contains("<strong>10,000</strong>", CStr(GetField(frm, "m_htmlText")))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
 End Class
