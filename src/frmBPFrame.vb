@@ -614,11 +614,16 @@ Public Class frmBPFrame
 
         Dim strImageCode As String = xmlElm.GetAttribute("ImageCode").Trim()
         Dim strCommonUrl As String = "http://image.moshimo.com/item_image/" + strImageCode + "/1/s.jpg"
-        Dim wc As System.Net.WebClient = New System.Net.WebClient
-        Dim imgStream As System.IO.Stream = wc.OpenRead(strCommonUrl)
-
-        Dim bit As System.Drawing.Bitmap = New System.Drawing.Bitmap(imgStream)
-        imgStream.Close()
+        ' 画像が取得できない場合はイメージなしで追加
+        Dim bit As System.Drawing.Bitmap = Nothing
+        Try
+            Using wc As System.Net.WebClient = New System.Net.WebClient
+                Using imgStream As System.IO.Stream = wc.OpenRead(strCommonUrl)
+                    bit = New System.Drawing.Bitmap(imgStream)
+                End Using
+            End Using
+        Catch ex As Exception
+        End Try
         ' 行追加
         Dim nIndex As Integer = DataGridView1.Rows.Add()
         ' チェックボックス
@@ -665,11 +670,16 @@ Public Class frmBPFrame
 
         Dim strImageCode As String = xmlElm.GetAttribute("ImageCode").Trim()
         Dim strCommonUrl As String = "http://image.moshimo.com/item_image/" + strImageCode + "/1/s.jpg"
-        Dim wc As System.Net.WebClient = New System.Net.WebClient
-        Dim imgStream As System.IO.Stream = wc.OpenRead(strCommonUrl)
-
-        Dim bit As System.Drawing.Bitmap = New System.Drawing.Bitmap(imgStream)
-        imgStream.Close()
+        ' 画像が取得できない場合はイメージなしで追加
+        Dim bit As System.Drawing.Bitmap = Nothing
+        Try
+            Using wc As System.Net.WebClient = New System.Net.WebClient
+                Using imgStream As System.IO.Stream = wc.OpenRead(strCommonUrl)
+                    bit = New System.Drawing.Bitmap(imgStream)
+                End Using
+            End Using
+        Catch ex As Exception
+        End Try
 
         ' 行追加
         Dim nIndex As Integer = DataGridView1.Rows.Add()

@@ -135,4 +135,26 @@ Public Class BookmarkTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub GoodsWhoseThumbnailCannotBeFetchedStayBookmarked()
+        ResetApp()
+        WriteBookmarks("1101", "9999", "1211")
+        Dim frm As frmBPFrame = ShowMain()
+        Try
+            Assert.Equal(3, frm.DataGridView1.Rows.Count)
+            Assert.Null(Cell(frm, "Image", 1))
+            Assert.Equal("1211", Cell(frm, "GoodsID", 2))
+            ' Goods as the status API answers them, with a picture the image server does not have.
+            Dim xmlDoc As New XmlDocument()
+            xmlDoc.LoadXml("<Goods GoodsID=""9998"" ImageCode=""F9998"" GoodsName=""No picture"" StockStatus=""1"" />")
+            Assert.True(frm.AddRowCheckedGoods(xmlDoc.DocumentElement))
+            Assert.Equal("No picture", Cell(frm, "GoodsName", 3))
+        Finally
+            frm.Close()
+        End Try
+        Dim saved As New XmlDocument()
+        saved.Load(SystemConst.GetAppPath() + "/CheckData.xml")
+        Assert.Equal(4, saved.DocumentElement.ChildNodes.Count)
+    End Sub
+
 End Class
