@@ -378,11 +378,17 @@ Public Class frmBPFrame
             Return True
         End If
 
+        ' 読めないプレイリストなら処理を抜ける
+        Dim xmlDoc As New System.Xml.XmlDocument
+        Try
+            xmlDoc.Load(strBGMPlaylistFile)
+        Catch ex As Exception
+            Return False
+        End Try
+
         ' 既存のプレイリスト削除
         lvBGMList.Items.Clear()
 
-        Dim xmlDoc As New System.Xml.XmlDocument
-        xmlDoc.Load(strBGMPlaylistFile)
         Dim xmlItem As System.Xml.XmlElement
         Dim xmlElm As System.Xml.XmlElement = xmlDoc.DocumentElement
         Dim strFile As String
@@ -1442,6 +1448,10 @@ Public Class frmBPFrame
             m_lvItemBGMPrev.BackColor = Me.lvBGMList.BackColor
         End If
 
+        ' 削除で曲数より先になった場合は先頭から
+        If m_nPlayMusicIndex >= Me.lvBGMList.Items.Count Then
+            m_nPlayMusicIndex = 0
+        End If
         m_lvItemBGMPrev = Me.lvBGMList.Items(Me.m_nPlayMusicIndex)
         ' 再生曲情報表示
         m_lvItemBGMPrev.BackColor = Color.SkyBlue
@@ -1541,6 +1551,7 @@ Public Class frmBPFrame
         Dim mciCommand As String
 
         m_bBGMPlaying = False
+        m_bBGMPausing = False
 
         ' 停止コマンド送信
         mciCommand = "stop " + m_aliasName

@@ -189,4 +189,36 @@ Public Class BgmTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PlayAfterTheTrackPlayedLastIsDeletedStartsTheFirst()
+        ResetApp()
+        Dim frm As frmBPFrame = PlayerWithTwoWavs()
+        Try
+            frm.btnMusicPlay.PerformClick()
+            frm.btnBGMNext.PerformClick()
+            frm.btnMusicStop.PerformClick()
+            frm.lvBGMList.Items(1).Selected = True
+            frm.tsmiBGMdelete.PerformClick()
+            frm.btnMusicPlay.PerformClick()
+            Assert.Equal("one.wav", frm.lblBGMPlayTitle.Text)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreadablePlaylistLeavesTheListAsItIs()
+        ResetApp()
+        File.WriteAllText(SystemConst.GetAppPath() + "/BgmPlaylist.xml", "not a playlist")
+        Dim frm As frmBPFrame = PlayerWithTwoWavs()
+        Try
+            Dim strPly As String = Path.Combine(NewFolder(), "list.ply")
+            File.WriteAllText(strPly, "not a playlist")
+            CallPrivate(frm, "InitBGM", strPly)
+            Assert.Equal(2, frm.lvBGMList.Items.Count)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
 End Class
