@@ -271,6 +271,7 @@ Public Class frmBPFrame
         End If
         ' 初期表示
         If m_listDisplayFiles.Count > 0 Then
+            If Not pbxViewer.Image Is Nothing Then pbxViewer.Image.Dispose()
             pbxViewer.Image = Image.FromFile(m_listDisplayFiles(m_nPicDisplayIndex))
         End If
 
@@ -507,6 +508,7 @@ Public Class frmBPFrame
             If TabControl1.TabPages(TabControl1.SelectedIndex).Text = "画像" Then
                 ' 画像
                 If m_listDisplayFiles.Count > 0 Then
+                    If Not pbxViewer.Image Is Nothing Then pbxViewer.Image.Dispose()
                     pbxViewer.Image = Image.FromFile(m_listDisplayFiles(m_nPicDisplayIndex))
                 End If
             Else
@@ -754,10 +756,8 @@ Public Class frmBPFrame
             OptionInit()
             Init()
 
-            frm.Dispose()
-
-
         End If
+        frm.Dispose()
 
         ' 再生中の場合再生開始
         If btnStop.Text = "Stop" Then
@@ -1087,6 +1087,7 @@ Public Class frmBPFrame
                 If m_nPicDisplayIndex > m_listDisplayFiles.Count - 1 Then
                     m_nPicDisplayIndex = 0
                 End If
+                If Not pbxViewer.Image Is Nothing Then pbxViewer.Image.Dispose()
                 pbxViewer.Image = Image.FromFile(m_listDisplayFiles(m_nPicDisplayIndex))
             End If
         Else
@@ -1117,6 +1118,7 @@ Public Class frmBPFrame
                 If m_nPicDisplayIndex < 0 Then
                     m_nPicDisplayIndex = m_listDisplayFiles.Count - 1
                 End If
+                If Not pbxViewer.Image Is Nothing Then pbxViewer.Image.Dispose()
                 pbxViewer.Image = Image.FromFile(m_listDisplayFiles(m_nPicDisplayIndex))
             End If
         Else

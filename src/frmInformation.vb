@@ -1,10 +1,9 @@
 Public Class frmInformation
 
     ''' <summary>
-    ''' Only clicks on the bare form reach here; clicks on either label raise that label's event
-    ''' instead.
+    ''' Clicks on the form or on either label close it.
     ''' </summary>
-    Private Sub frmInformation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub frmInformation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click, lblInformation.Click, Label1.Click
         '画面をクリックすると画面を閉じます。
 
         Me.Close()
