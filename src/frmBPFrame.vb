@@ -271,6 +271,10 @@ Public Class frmBPFrame
         End If
         ' 初期表示
         If m_listDisplayFiles.Count > 0 Then
+            ' 画像数より先の画像は先頭から表示
+            If m_nPicDisplayIndex > m_listDisplayFiles.Count - 1 Then
+                m_nPicDisplayIndex = 0
+            End If
             If Not pbxViewer.Image Is Nothing Then pbxViewer.Image.Dispose()
             pbxViewer.Image = Image.FromFile(m_listDisplayFiles(m_nPicDisplayIndex))
         End If

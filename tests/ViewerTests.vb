@@ -97,6 +97,16 @@ Public Class ViewerTests
             frm.btnOption.PerformClick()
             Assert.Equal(0, GetField(frm, "m_nPicDisplayIndex"))
             Assert.Equal(Color.FromArgb(60, 0, 0), CType(frm.pbxViewer.Image, Bitmap).GetPixel(0, 0))
+
+            ' The same folder after the image shown is deleted.
+            WriteImage(Path.Combine(strFolder, "img2.png"), Color.Blue)
+            OnNextWindow(Sub(f) CType(f, frmOption).btnOK.PerformClick())
+            frm.btnOption.PerformClick()
+            frm.btnNext.PerformClick()
+            File.Delete(Path.Combine(strFolder, "img2.png"))
+            OnNextWindow(Sub(f) CType(f, frmOption).btnOK.PerformClick())
+            frm.btnOption.PerformClick()
+            Assert.Equal(Color.FromArgb(60, 0, 0), CType(frm.pbxViewer.Image, Bitmap).GetPixel(0, 0))
         Finally
             frm.Close()
         End Try
