@@ -1598,7 +1598,7 @@ Public Class frmBPFrame
     Private Sub btnBGMFromFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBGMFromFile.Click
 
         ' 1.フォルダの選択確認
-        If Me.txbBGMFolder.Text.Length = 0 Then
+        If Not Directory.Exists(Me.txbBGMFolder.Text) Then
             MsgBox("再生ファイルのあるフォルダを指定してください。", MsgBoxStyle.Exclamation, "エラー")
             Return
         End If

@@ -117,10 +117,17 @@ Public Class BgmTests
         Dim strFolder As String = NewFolder()
         WriteWav(Path.Combine(strFolder, "three.wav"), 3)
         Dim frm As frmBPFrame = ShowMain()
+        Dim captions As New List(Of String)
         Try
             frm.TabControl1.SelectedTab = frm.TabPageBGM
-            frm.txbBGMFolder.Text = strFolder
             frm.ckbxWav.Checked = True
+            ' A folder that does not exist.
+            frm.txbBGMFolder.Text = Path.Combine(strFolder, "missing")
+            CloseNextMessage(captions)
+            frm.btnBGMFromFile.PerformClick()
+            Assert.Equal(New String() {"エラー"}, captions)
+
+            frm.txbBGMFolder.Text = strFolder
             frm.btnBGMFromFile.PerformClick()
             Assert.Equal("00:00:03", frm.lvBGMList.Items(0).SubItems(2).Text)
         Finally
