@@ -1454,7 +1454,7 @@ Public Class frmBPFrame
             m_lvItemBGMPrev.BackColor = Me.lvBGMList.BackColor
         End If
 
-        ' 削除で曲数より先になった場合は先頭から
+        ' 曲数より先の曲は先頭から再生
         If m_nPlayMusicIndex >= Me.lvBGMList.Items.Count Then
             m_nPlayMusicIndex = 0
         End If
