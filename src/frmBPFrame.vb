@@ -627,15 +627,7 @@ Public Class frmBPFrame
         Dim strImageCode As String = xmlElm.GetAttribute("ImageCode").Trim()
         Dim strCommonUrl As String = "http://image.moshimo.com/item_image/" + strImageCode + "/1/s.jpg"
         ' 画像が取得できない場合はイメージなしで追加
-        Dim bit As System.Drawing.Bitmap = Nothing
-        Try
-            Using wc As System.Net.WebClient = New System.Net.WebClient
-                Using imgStream As System.IO.Stream = wc.OpenRead(strCommonUrl)
-                    bit = New System.Drawing.Bitmap(imgStream)
-                End Using
-            End Using
-        Catch ex As Exception
-        End Try
+        Dim bit As System.Drawing.Bitmap = LoadThumbnail(strCommonUrl)
         ' 行追加
         Dim nIndex As Integer = DataGridView1.Rows.Add()
         ' チェックボックス
@@ -676,6 +668,23 @@ Public Class frmBPFrame
     End Function
 
     '-----------------------------------------------------------
+    ' 商品の画像取得（取得できない場合はNothing）
+    '-----------------------------------------------------------
+    Private Function LoadThumbnail(ByVal strUrl As String) As System.Drawing.Bitmap
+
+        Try
+            Using wc As System.Net.WebClient = New System.Net.WebClient
+                Using imgStream As System.IO.Stream = wc.OpenRead(strUrl)
+                    Return New System.Drawing.Bitmap(imgStream)
+                End Using
+            End Using
+        Catch ex As Exception
+            Return Nothing
+        End Try
+
+    End Function
+
+    '-----------------------------------------------------------
     ' DatagridviewにXMLから1行追加（起動時からの復元）
     '-----------------------------------------------------------
     Public Function AddRowCheckedGoodsInit(ByVal xmlElm As System.Xml.XmlElement) As Boolean
@@ -683,15 +692,7 @@ Public Class frmBPFrame
         Dim strImageCode As String = xmlElm.GetAttribute("ImageCode").Trim()
         Dim strCommonUrl As String = "http://image.moshimo.com/item_image/" + strImageCode + "/1/s.jpg"
         ' 画像が取得できない場合はイメージなしで追加
-        Dim bit As System.Drawing.Bitmap = Nothing
-        Try
-            Using wc As System.Net.WebClient = New System.Net.WebClient
-                Using imgStream As System.IO.Stream = wc.OpenRead(strCommonUrl)
-                    bit = New System.Drawing.Bitmap(imgStream)
-                End Using
-            End Using
-        Catch ex As Exception
-        End Try
+        Dim bit As System.Drawing.Bitmap = LoadThumbnail(strCommonUrl)
 
         ' 行追加
         Dim nIndex As Integer = DataGridView1.Rows.Add()
