@@ -1653,39 +1653,39 @@ Public Class frmBPFrame
         End If
 
         ' 拡張子で場合分け
-        Dim talableLviItem As ListViewItem
+        Dim lvItem As ListViewItem
         Select Case Path.GetExtension(strFilePath).ToLower
             Case ".wav"
-                talableLviItem = New ListViewItem()
+                lvItem = New ListViewItem()
                 Dim mciInfo As MCI = New MCI()
-                talableLviItem.Text = System.IO.Path.GetFileName(strFilePath)
-                talableLviItem.SubItems.Add("")
+                lvItem.Text = System.IO.Path.GetFileName(strFilePath)
+                lvItem.SubItems.Add("")
                 Dim span As TimeSpan = New TimeSpan(0, 0, mciInfo.GetTime(strFilePath))
-                talableLviItem.SubItems.Add(span.ToString)
-                talableLviItem.SubItems.Add("")
-                talableLviItem.SubItems.Add("")
-                talableLviItem.SubItems.Add("")
-                talableLviItem.SubItems.Add("")
-                talableLviItem.SubItems.Add(Path.GetDirectoryName(strFilePath))
+                lvItem.SubItems.Add(span.ToString)
+                lvItem.SubItems.Add("")
+                lvItem.SubItems.Add("")
+                lvItem.SubItems.Add("")
+                lvItem.SubItems.Add("")
+                lvItem.SubItems.Add(Path.GetDirectoryName(strFilePath))
             Case ".mp3"
-                talableLviItem = New ListViewItem()
+                lvItem = New ListViewItem()
                 Dim mp3Info As MP3 = New MP3()
                 mp3Info.GetInfo(strFilePath)
-                talableLviItem.Text = System.IO.Path.GetFileName(strFilePath)
-                talableLviItem.SubItems.Add(mp3Info.Title)
-                talableLviItem.SubItems.Add(mp3Info.PlayTime)
-                talableLviItem.SubItems.Add(mp3Info.Artist)
-                talableLviItem.SubItems.Add(mp3Info.AlbumTitle)
-                talableLviItem.SubItems.Add(mp3Info.TrackNo)
-                talableLviItem.SubItems.Add(mp3Info.SaleYear)
-                talableLviItem.SubItems.Add(Path.GetDirectoryName(strFilePath))
+                lvItem.Text = System.IO.Path.GetFileName(strFilePath)
+                lvItem.SubItems.Add(mp3Info.Title)
+                lvItem.SubItems.Add(mp3Info.PlayTime)
+                lvItem.SubItems.Add(mp3Info.Artist)
+                lvItem.SubItems.Add(mp3Info.AlbumTitle)
+                lvItem.SubItems.Add(mp3Info.TrackNo)
+                lvItem.SubItems.Add(mp3Info.SaleYear)
+                lvItem.SubItems.Add(Path.GetDirectoryName(strFilePath))
 
             Case Else
                 Return
         End Select
 
         ' 追加
-        Me.lvBGMList.Items.Add(talableLviItem)
+        Me.lvBGMList.Items.Add(lvItem)
 
     End Sub
 

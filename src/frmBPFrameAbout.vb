@@ -8,7 +8,7 @@ Public Class frmBPFrameAbout
     ''' Runs on each load and overwrites the designer placeholder texts with values read from the
     ''' assembly attributes.
     ''' </summary>
-    Private Sub frmAboutBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmBPFrameAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         '' このフォームを初期化します。
 
         '文字列 TitleAssembly に、アセンブリのタイトルを取得します。
@@ -35,7 +35,7 @@ Public Class frmBPFrameAbout
         Me.Close()
     End Sub
 
-    Private Sub llbURL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblURL.Click
+    Private Sub lblURL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblURL.Click
         ' 'HP'をクリックすると指定リンク先へ移動します。
 
         Try
