@@ -4,7 +4,7 @@
 Public Class ComboBoxItem
     Private m_Text As String
     Private m_Value As String
-    Public m_xmlElm As System.Xml.XmlElement
+    Private m_xmlElm As System.Xml.XmlElement
 
     Public Sub New(ByVal text As String, ByVal value As String, ByVal xmlElm As System.Xml.XmlElement)
         m_Text = text

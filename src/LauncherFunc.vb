@@ -73,7 +73,7 @@ Friend Class LauncherFunc
         End If
 
         Try
-            Dim p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
+            System.Diagnostics.Process.Start(psi)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, "プログラム実行エラー")
         End Try

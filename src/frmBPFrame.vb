@@ -839,7 +839,6 @@ Public Class frmBPFrame
     '-----------------------------------------------------------
     Private Sub DataGridView1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
-        Const nMax As Integer = MAX_BOOKMARK
         ' チェック済み商品数
         Dim nCheckCnt As Integer = 0
 
@@ -851,8 +850,8 @@ Public Class frmBPFrame
 
         ' 指定数を超える場合
         ' 今回のチェックをはずす。
-        If nCheckCnt > nMax Then
-            MsgBox("最大チェック可能数は" + CType(nMax, String) + "です。", MsgBoxStyle.Critical, "警告")
+        If nCheckCnt > MAX_BOOKMARK Then
+            MsgBox("最大チェック可能数は" + CType(MAX_BOOKMARK, String) + "です。", MsgBoxStyle.Critical, "警告")
             If DataGridView1.IsCurrentCellDirty Then
                 DataGridView1.CommitEdit(DataGridViewDataErrorContexts.Commit)
             End If
@@ -1694,11 +1693,8 @@ Public Class frmBPFrame
     '-----------------------------------------------------------
     Private Sub lvBGMList_ItemDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles lvBGMList.ItemDrag
 
-        Dim selectedListViewItemCollection As System.Windows.Forms.ListView.SelectedListViewItemCollection
-        selectedListViewItemCollection = Me.lvBGMList.SelectedItems
-        Dim eBGMDrag As DragDropEffects
         m_lvItemHighLight = Nothing
-        eBGMDrag = Me.lvBGMList.DoDragDrop(selectedListViewItemCollection, DragDropEffects.Move)
+        Me.lvBGMList.DoDragDrop(Me.lvBGMList.SelectedItems, DragDropEffects.Move)
 
     End Sub
 
@@ -1711,7 +1707,6 @@ Public Class frmBPFrame
             ' ファイル追加処理
             e.Effect = DragDropEffects.Link
         Else
-            e.Effect = DragDropEffects.None
             ' アイテム移動処理
             e.Effect = DragDropEffects.Move
             If e.Data.GetDataPresent(GetType(System.Windows.Forms.ListView.SelectedListViewItemCollection)) Then
@@ -1788,7 +1783,6 @@ Public Class frmBPFrame
             selectedListViewItemCollection = CType(e.Data.GetData(GetType(System.Windows.Forms.ListView.SelectedListViewItemCollection)), _
               System.Windows.Forms.ListView.SelectedListViewItemCollection)
             ' 移動先アイテムを取り出す
-            targetItem = Nothing
             Dim targetPoint As Point
             targetPoint = Me.lvBGMList.PointToClient(New Point(e.X, e.Y))
             targetItem = Me.lvBGMList.GetItemAt(targetPoint.X, targetPoint.Y)
