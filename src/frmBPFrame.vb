@@ -258,9 +258,9 @@ Public Class frmBPFrame
         ' 画像リスト生成
         Dim nIcludeSubFolder As Integer
         If m_OptImage_BlSubFolder Then
-            nIcludeSubFolder = 1
+            nIcludeSubFolder = SearchOption.AllDirectories
         Else
-            nIcludeSubFolder = 0
+            nIcludeSubFolder = SearchOption.TopDirectoryOnly
         End If
         Dim strExtention As String
         If Directory.Exists(m_OptImage_StrImagePath) Then
@@ -1619,9 +1619,9 @@ Public Class frmBPFrame
 
         Dim nIcludeSubFolder As Integer
         If Me.ckbxBGMUseSubfolder.Checked Then
-            nIcludeSubFolder = 1
+            nIcludeSubFolder = SearchOption.AllDirectories
         Else
-            nIcludeSubFolder = 0
+            nIcludeSubFolder = SearchOption.TopDirectoryOnly
         End If
 
         ' 既存のプレイリスト削除
