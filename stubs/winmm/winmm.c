@@ -1,7 +1,7 @@
 /*
  * Stand-in for Windows' winmm.dll mciSendString, which is not here: there is no sound device, so
  * nothing is played. Mono loads it as libwinmm.so. It takes the MCI commands the program sends,
- * keeps each alias's state, answers "status <alias> length" in milliseconds computed from the file
+ * keeps each open alias, answers "status <alias> length" in milliseconds computed from the file
  * (WAV from its header, MP3 from its first MPEG frame header and its size), and writes each command
  * it takes to stderr.
  */
@@ -17,7 +17,6 @@
 struct device {
     char alias[64];
     long length_ms;
-    const char *state;
 };
 
 static struct device devices[MAX_ALIASES];
@@ -106,7 +105,6 @@ static int open_device(const char *args)
     d->length_ms = (n > 4 && !strcasecmp(path + n - 4, ".mp3")) ? mp3_length(f) : wav_length(f);
     fclose(f);
     strcpy(d->alias, alias);
-    d->state = "stopped";
     return 0;
 }
 
@@ -122,11 +120,8 @@ int mciSendString(const char *command, char *buffer, int buffer_size, void *call
     if (sscanf(command, "%*s %63s", alias) != 1 || !(d = find(alias))) return MCIERR_INVALID_DEVICE_NAME;
     if (!strcmp(verb, "status") && sscanf(command, "%*s %*s %15s", what) == 1 && !strcmp(what, "length")) {
         if (buffer && buffer_size > 0) snprintf(buffer, (size_t)buffer_size, "%ld", d->length_ms);
-    } else if (!strcmp(verb, "play")) d->state = "playing";
-    else if (!strcmp(verb, "pause")) d->state = "paused";
-    else if (!strcmp(verb, "resume")) d->state = "playing";
-    else if (!strcmp(verb, "stop")) d->state = "stopped";
-    else if (!strcmp(verb, "close")) d->alias[0] = 0;
-    else return MCIERR_UNRECOGNIZED_COMMAND;
+    } else if (!strcmp(verb, "close")) d->alias[0] = 0;
+    else if (strcmp(verb, "play") && strcmp(verb, "pause") && strcmp(verb, "resume") && strcmp(verb, "stop"))
+        return MCIERR_UNRECOGNIZED_COMMAND;
     return 0;
 }
